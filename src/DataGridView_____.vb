@@ -45,10 +45,10 @@ L0:
 
         ' When RadioButton2 is checked, the prepared query in Label2 runs instead of the typed
         ' text.
-        If Form1.RadioButton2.Checked = True Then
-            mycmd = Form1.Label2.Text
+        If Fm_main.RadioButton2.Checked = True Then
+            mycmd = Fm_main.Label2.Text
         Else
-            mycmd = Form1.TB_select.Text
+            mycmd = Fm_main.TB_select.Text
         End If
 
         ' コマンド設定
