@@ -34,6 +34,9 @@ Err_STOP:
     End Sub
 
     Private Sub BT_HELP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_HELP.Click
+        On Error Resume Next
+        ' Mono では Help_Load の ShowInTaskbar 変更後にハンドルが無くなるので、先にハンドルを作らせる
+        Dim hwnd As IntPtr = Help.Handle
         ' Help は画面外に置かれているので、メイン画面の右に戻す
         Help.Location = New Point(Me.Right, Me.Top)
         Help.Activate()

@@ -1,0 +1,46 @@
+Imports System.Text
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared steps: the program's forms are the default instances that its own code uses.
+''' </summary>
+Module TestSupport
+    Public Const MENU_TEXT As String =
+        "127.0.0.1,sa,secret,testdb,admin1" & vbCrLf &
+        "社員検索,社員番号で検索します" & vbCrLf &
+        "SELECT id, name FROM emp WHERE id = @data1" & vbCrLf &
+        "★全件,管理者用" & vbCrLf &
+        "SELECT * FROM emp" & vbCrLf &
+        "名前検索,名前で検索します" & vbCrLf &
+        "SELECT id, name FROM emp WHERE name = @data1" & vbCrLf
+
+    Public Function Forms() As Quick_SQL.My.MyProject.MyForms
+        Return Quick_SQL.My.MyProject.Forms
+    End Function
+
+    ''' <summary>Encrypts a menu text as the import does, into menu_file.</summary>
+    Public Sub WriteMenu(ByVal menu_file As String)
+        Dim plain As String = Path.GetTempFileName()
+        File.WriteAllText(plain, MENU_TEXT, New UTF8Encoding(False))
+        暗号化.EncryptFile(plain, menu_file, "KEY_HERE")
+        File.Delete(plain)
+    End Sub
+
+    ''' <summary>Shows the main window on a fresh menu file; its Load reads settings, history and menu.</summary>
+    Public Function ShowMain() As Fm_main
+        menu_path = Path.GetTempFileName()
+        WriteMenu(menu_path)
+        Forms.Fm_main.Show()
+        Return Forms.Fm_main
+    End Function
+
+    ''' <summary>Closes the main window and removes what its Load and close wrote.</summary>
+    Public Sub CloseMain()
+        Forms.Fm_main.Close()
+        For Each f As String In {menu_path, RIREKI_TF, RIREKI_TFB, Application.StartupPath & "/" & HPRO_P() & "_ini.txt"}
+            If File.Exists(f) Then File.Delete(f)
+        Next
+        admin_md = False
+    End Sub
+End Module
