@@ -1,3 +1,5 @@
+Imports System.Data.SqlClient
+
 Public Class Fm_main
 
     Private Sub Fm_main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -23,6 +25,45 @@ Err_STOP:
         On Error Resume Next
         Label1.Text = cmd_help(ListBox1.SelectedIndex)
         Label2.Text = SQL_C(ListBox1.SelectedIndex)
+    End Sub
+
+    Private Sub BT_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_OK.Click
+        On Error GoTo Err_STOP
+
+        ' FM_AC の自動変換(全角・半角・大文字・小文字)
+        If CBool(INI_D(5)) Then CB_AC.Text = StrConv(CB_AC.Text, VbStrConv.Wide)
+        If CBool(INI_D(6)) Then CB_AC.Text = StrConv(CB_AC.Text, VbStrConv.Narrow)
+        If CBool(INI_D(7)) Then CB_AC.Text = StrConv(CB_AC.Text, VbStrConv.Uppercase)
+        If CBool(INI_D(8)) Then CB_AC.Text = StrConv(CB_AC.Text, VbStrConv.Lowercase)
+        Dim in_t As String = CB_AC.Text
+
+        ' 入力履歴の学習は、オートコンプリートが有効で履歴を固定していないときだけ
+        If CBool(INI_D(0)) And Not CBool(INI_D(3)) Then
+            T_ADD()
+            AUTO_CONP()
+        End If
+        If CBool(INI_D(4)) And in_t <> "" Then Clipboard.SetText(in_t)
+
+        Dim mycmd As String
+        If RadioButton1.Checked = True Then
+            mycmd = TB_select.Text
+        Else
+            mycmd = Label2.Text
+        End If
+
+        ' メニューの SQL はそのまま実行し、入力値は @data1 として渡す
+        Using cn As New SqlConnection("Data Source=" & S_IP & ";Initial Catalog=" & S_DB & ";User ID=" & S_ID & ";Password=" & S_PW)
+            Dim sqlcmd As New SqlCommand(mycmd, cn)
+            sqlcmd.Parameters.AddWithValue("@data1", in_t)
+            Dim dt As New DataTable
+            Dim da As New SqlDataAdapter(sqlcmd)
+            da.Fill(dt)
+            DataGridView1.DataSource = dt
+        End Using
+
+        Exit Sub
+Err_STOP:
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub BT_AC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_AC.Click

@@ -1,0 +1,82 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Starts the SQL Server stand-in (stubs/SqlServerStub) on port 1433 of this machine, where the test
+''' menu's header (server 127.0.0.1) points, on a fresh SQLite file holding the table emp.
+''' </summary>
+Public Class SqlServerStandIn
+    Implements IDisposable
+    Private ReadOnly db_file As String = Path.GetTempFileName()
+    Private ReadOnly stub As Process
+
+    Public Sub New()
+        Dim dll As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/SqlServerStub/bin/Debug/net10.0/SqlServerStub.dll")
+        Dim psi As New ProcessStartInfo("dotnet", """" & dll & """ 1433 """ & db_file & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        stub = Process.Start(psi)
+        stub.StandardOutput.ReadLine() ' it prints a line once it listens
+        Using cn As New SqlConnection("Data Source=127.0.0.1;User ID=sa;Password=x"),
+              cmd As New SqlCommand("CREATE TABLE emp(id TEXT, name TEXT); INSERT INTO emp VALUES ('1', '山田'), ('2', '佐藤'), ('3', 'ABC')", cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SqlConnection.ClearAllPools()
+        stub.Kill()
+        stub.WaitForExit()
+        File.Delete(db_file)
+    End Sub
+End Class
+
+Public Class QueryTests
+    Implements IClassFixture(Of SqlServerStandIn)
+
+    Private Function Run(ByVal fm As Fm_main, ByVal entry As Integer, ByVal input As String) As String()
+        fm.ListBox1.SelectedIndex = entry
+        fm.CB_AC.Text = input
+        fm.BT_OK.PerformClick()
+        Return fm.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value & "|" & r.Cells(1).Value)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub EntrySql_ReturnsTheRowsMatchingTheInput()
+        Dim fm As Fm_main = ShowMain()
+        Try
+            Assert.Equal({"2|佐藤"}, Run(fm, 0, "2"))
+            Assert.Empty(Run(fm, 0, "9"))
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AdminTypedSql_RunsWhenRadioButton1IsChecked()
+        Dim fm As Fm_main = ShowMain()
+        Try
+            fm.TB_select.Text = "SELECT id, name FROM emp WHERE name = @data1"
+            fm.RadioButton1.Checked = True
+            Assert.Equal({"1|山田"}, Run(fm, 0, "山田"))
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConversionAndFixedHistory_ChangeWhatIsSentAndLearned()
+        Dim fm As Fm_main = ShowMain()
+        Try
+            INI_D(7) = "True" ' upper case
+            Assert.Equal({"3|ABC"}, Run(fm, 2, "abc"))
+            Assert.Equal("ABC", RIREKI_D(INI_D(1) - 1))
+            INI_D(3) = "True" ' fixed history
+            Run(fm, 2, "xyz")
+            Assert.Equal("ABC", RIREKI_D(INI_D(1) - 1))
+            Assert.DoesNotContain("XYZ", fm.CB_AC.Items.Cast(Of String)())
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+End Class
