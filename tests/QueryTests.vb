@@ -65,6 +65,20 @@ Public Class QueryTests
     End Sub
 
     <Fact>
+    Public Sub BadSql_ShowsTheErrorAndTheWindowStaysUsable()
+        Dim fm As Fm_main = ShowMain()
+        Try
+            fm.TB_select.Text = "SELECT * FROM nosuch"
+            fm.RadioButton1.Checked = True
+            Assert.Contains("no such table: nosuch", AnswerMessage(Sub() Run(fm, 0, "1")))
+            fm.RadioButton2.Checked = True
+            Assert.Equal({"1|山田"}, Run(fm, 0, "1"))
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ConversionAndFixedHistory_ChangeWhatIsSentAndLearned()
         Dim fm As Fm_main = ShowMain()
         Try

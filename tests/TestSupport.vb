@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Text
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -43,4 +44,25 @@ Module TestSupport
         Next
         admin_md = False
     End Sub
+
+    ''' <summary>Runs act, closing the message box that it opens (Mono's MessageBoxForm); returns that box's text.</summary>
+    Public Function AnswerMessage(ByVal act As Action) As String
+        Dim said As String = Nothing
+        Dim t As New Timer()
+        t.Interval = 200
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.GetType().Name = "MessageBoxForm" Then
+                                       t.Stop()
+                                       said = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                       f.Close()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        act()
+        t.Dispose()
+        Return said
+    End Function
 End Module
