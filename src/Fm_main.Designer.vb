@@ -27,6 +27,7 @@ Partial Class Fm_main
         Me.BT_AC = New System.Windows.Forms.Button
         Me.BT_OP = New System.Windows.Forms.Button
         Me.BT_HELP = New System.Windows.Forms.Button
+        Me.BT_CSV = New System.Windows.Forms.Button
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
         Me.RadioButton1 = New System.Windows.Forms.RadioButton
         Me.RadioButton2 = New System.Windows.Forms.RadioButton
@@ -97,6 +98,15 @@ Partial Class Fm_main
         Me.BT_HELP.Text = "Help"
         Me.BT_HELP.UseVisualStyleBackColor = True
         '
+        'BT_CSV
+        '
+        Me.BT_CSV.Location = New System.Drawing.Point(560, 99)
+        Me.BT_CSV.Name = "BT_CSV"
+        Me.BT_CSV.Size = New System.Drawing.Size(72, 23)
+        Me.BT_CSV.TabIndex = 9
+        Me.BT_CSV.Text = "CSV"
+        Me.BT_CSV.UseVisualStyleBackColor = True
+        '
         'GroupBox3
         '
         Me.GroupBox3.Controls.Add(Me.RadioButton1)
@@ -105,7 +115,7 @@ Partial Class Fm_main
         Me.GroupBox3.Controls.Add(Me.Label2)
         Me.GroupBox3.Location = New System.Drawing.Point(222, 96)
         Me.GroupBox3.Name = "GroupBox3"
-        Me.GroupBox3.Size = New System.Drawing.Size(410, 160)
+        Me.GroupBox3.Size = New System.Drawing.Size(330, 160)
         Me.GroupBox3.TabIndex = 7
         Me.GroupBox3.TabStop = False
         Me.GroupBox3.Text = "SQL"
@@ -140,7 +150,7 @@ Partial Class Fm_main
         Me.TB_select.Location = New System.Drawing.Point(8, 40)
         Me.TB_select.Multiline = True
         Me.TB_select.Name = "TB_select"
-        Me.TB_select.Size = New System.Drawing.Size(394, 60)
+        Me.TB_select.Size = New System.Drawing.Size(314, 60)
         Me.TB_select.TabIndex = 2
         Me.TB_select.Visible = False
         '
@@ -148,7 +158,7 @@ Partial Class Fm_main
         '
         Me.Label2.Location = New System.Drawing.Point(8, 106)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(394, 48)
+        Me.Label2.Size = New System.Drawing.Size(314, 48)
         Me.Label2.TabIndex = 3
         '
         'DataGridView1
@@ -178,6 +188,7 @@ Partial Class Fm_main
         Me.Controls.Add(Me.BT_AC)
         Me.Controls.Add(Me.BT_OP)
         Me.Controls.Add(Me.BT_HELP)
+        Me.Controls.Add(Me.BT_CSV)
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.DataGridView1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -196,6 +207,7 @@ Partial Class Fm_main
     Friend WithEvents BT_AC As System.Windows.Forms.Button
     Friend WithEvents BT_OP As System.Windows.Forms.Button
     Friend WithEvents BT_HELP As System.Windows.Forms.Button
+    Friend WithEvents BT_CSV As System.Windows.Forms.Button
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton

@@ -15,6 +15,23 @@ Public Class Fm_main
         menu_dcdata = 暗号化.DecryptFile(menu_path, "KEY_HERE")
         menu_show()
 
+        ' 前回の検索語と項目
+        CB_AC.Text = read_serchw()
+        ListBox1.SelectedItem = read_selw()
+
+        ' リモート操作(Help.ext_fread が Quick-SQL_ext.ini から読んだ値)
+        If ex_r_mode = 1 Then
+            ListBox1.SelectedIndex = ex_sqlistn
+            CB_AC.Text = ex_data1
+            If ex_fshow = 0 Then WindowState = FormWindowState.Minimized
+            If ex_exen = 1 Then
+                BT_OK_Click(BT_OK, EventArgs.Empty)
+                If ex_csvfn <> "" Then csv_write(ex_csvfn, ex_csvm = "1")
+            End If
+            ' Help の Load が終わってから閉じる
+            If ex_exit = 1 Then BeginInvoke(New MethodInvoker(AddressOf Close))
+        End If
+
         Exit Sub
 Err_STOP:
         On Error Resume Next
@@ -43,6 +60,8 @@ Err_STOP:
             AUTO_CONP()
         End If
         If CBool(INI_D(4)) And in_t <> "" Then Clipboard.SetText(in_t)
+        serchw_wri(in_t)
+        selw_wri(ListBox1.Text)
 
         Dim mycmd As String
         If RadioButton1.Checked = True Then
@@ -65,6 +84,48 @@ Err_STOP:
 Err_STOP:
         MsgBox(Err.Description)
     End Sub
+
+    Private Sub BT_CSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_CSV.Click
+        On Error GoTo Err_STOP
+
+        ' 起動フォルダに日時の名前で書く(Help.tmp_fchk が数える *.csv)
+        csv_fn = Format(Now, "yyyyMMdd_HHmmss") & ".csv"
+        csv_write(IO.Path.Combine(Application.StartupPath, csv_fn), False)
+        Process.Start(IO.Path.Combine(Application.StartupPath, csv_fn))
+        Excel_act(csv_fn)
+
+        Exit Sub
+Err_STOP:
+        MsgBox(Err.Description)
+    End Sub
+
+    ''' <summary>
+    ''' グリッドを CSV に書く。列名の行、次に1行ずつ。add なら既存のファイルに追加する。
+    ''' </summary>
+    Public Sub csv_write(ByVal fname As String, ByVal add As Boolean)
+        Dim sw As New IO.StreamWriter(fname, add, System.Text.Encoding.Default)
+        Dim fields As New List(Of String)
+        For Each col As DataGridViewColumn In DataGridView1.Columns
+            fields.Add(csv_field(col.HeaderText))
+        Next
+        sw.WriteLine(String.Join(",", fields))
+        For Each row As DataGridViewRow In DataGridView1.Rows
+            fields.Clear()
+            For Each cell As DataGridViewCell In row.Cells
+                fields.Add(csv_field(Convert.ToString(cell.Value)))
+            Next
+            sw.WriteLine(String.Join(",", fields))
+        Next
+        sw.Close()
+    End Sub
+
+    ' カンマ・引用符・改行を含む値は引用符で囲み、中の引用符は二重にする
+    Private Function csv_field(ByVal s As String) As String
+        If s.Contains(",") Or s.Contains("""") Or s.Contains(vbCr) Or s.Contains(vbLf) Then
+            Return """" & s.Replace("""", """""") & """"
+        End If
+        Return s
+    End Function
 
     Private Sub BT_AC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_AC.Click
         FM_AC.ShowDialog()

@@ -79,6 +79,42 @@ Public Class QueryTests
     End Sub
 
     <Fact>
+    Public Sub LastSearchWordAndEntry_ComeBackAtTheNextStart()
+        Dim fm As Fm_main = ShowMain()
+        Try
+            Run(fm, 2, "佐藤")
+            fm.Close()
+            fm = ShowMain()
+            Assert.Equal("佐藤", fm.CB_AC.Text)
+            Assert.Equal("名前検索", fm.ListBox1.SelectedItem)
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RemoteFile_RunsTheEntryWritesTheCsvAndEnds()
+        Dim ini As String = Application.StartupPath & "/Quick-SQL_ext.ini"
+        Dim csv As String = Path.GetTempFileName()
+        File.WriteAllText(csv, "old" & vbCrLf)
+        File.WriteAllText(ini, "[sys]" & vbCrLf & "r_mode=1" & vbCrLf & "sqlistn=0" & vbCrLf & "data1=2" & vbCrLf &
+                          "exen=1" & vbCrLf & "csvfn=" & csv & vbCrLf & "csvm=0" & vbCrLf & "fshow=1" & vbCrLf & "exit=1" & vbCrLf)
+        WriteMenu(Application.StartupPath & "/" & Process.GetCurrentProcess().ProcessName & "_aux.dat")
+        Try
+            Forms.Help.Show()
+            Dim fm As Fm_main = Forms.Fm_main
+            Application.DoEvents()
+            Assert.False(File.Exists(ini))
+            Assert.Equal({"id,name", "2,佐藤"}, File.ReadAllLines(csv))
+            Assert.True(fm.IsDisposed)
+        Finally
+            ex_r_mode = 0
+            File.Delete(csv)
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ConversionAndFixedHistory_ChangeWhatIsSentAndLearned()
         Dim fm As Fm_main = ShowMain()
         Try

@@ -39,7 +39,7 @@ Module TestSupport
     ''' <summary>Closes the main window and removes what its Load and close wrote.</summary>
     Public Sub CloseMain()
         Forms.Fm_main.Close()
-        For Each f As String In {menu_path, RIREKI_TF, RIREKI_TFB, Application.StartupPath & "/" & HPRO_P() & "_ini.txt"}
+        For Each f As String In {menu_path, RIREKI_TF, RIREKI_TFB, Application.StartupPath & "/" & HPRO_P() & "_ini.txt", Application.StartupPath & "/Quick-SQL.ini"}
             If File.Exists(f) Then File.Delete(f)
         Next
         admin_md = False
