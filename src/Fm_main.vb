@@ -6,8 +6,9 @@ Public Class Fm_main
         On Error GoTo Err_STOP
 
         ' 履歴ファイルとバックアップは、INI_WRITE の設定ファイルと同じく起動フォルダにプロジェクト名で置く
-        RIREKI_TF = Application.StartupPath & "\" & HPRO_P() & "_rireki.txt"
-        RIREKI_TFB = Application.StartupPath & "\" & HPRO_P() & "_rireki_bak.txt"
+        ' (Path.Combine: Mono の Process.Start は引数の \ を落とすので、Notepad に渡す名前に \ を使わない)
+        RIREKI_TF = IO.Path.Combine(Application.StartupPath, HPRO_P() & "_rireki.txt")
+        RIREKI_TFB = IO.Path.Combine(Application.StartupPath, HPRO_P() & "_rireki_bak.txt")
         ini_p()
         BT_OK.Text = INI_D(9)
 
@@ -90,8 +91,14 @@ Err_STOP:
 
         ' 起動フォルダに日時の名前で書く(Help.tmp_fchk が数える *.csv)
         csv_fn = Format(Now, "yyyyMMdd_HHmmss") & ".csv"
-        csv_write(IO.Path.Combine(Application.StartupPath, csv_fn), False)
-        Process.Start(IO.Path.Combine(Application.StartupPath, csv_fn))
+        Dim csv_path As String = IO.Path.Combine(Application.StartupPath, csv_fn)
+        csv_write(csv_path, False)
+        ' Mono の Process.Start は関連付けのプログラムを探さないので、Linux では xdg-open に渡す
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & csv_path & """")
+        Else
+            Process.Start(csv_path)
+        End If
         Excel_act(csv_fn)
 
         Exit Sub
@@ -137,8 +144,6 @@ Err_STOP:
 
     Private Sub BT_HELP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_HELP.Click
         On Error Resume Next
-        ' Mono では Help_Load の ShowInTaskbar 変更後にハンドルが無くなるので、先にハンドルを作らせる
-        Dim hwnd As IntPtr = Help.Handle
         ' Help は画面外に置かれているので、メイン画面の右に戻す
         Help.Location = New Point(Me.Right, Me.Top)
         Help.Activate()

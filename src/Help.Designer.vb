@@ -67,6 +67,7 @@ Partial Class Help
         Me.Controls.Add(Me.Button1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Help"
+        Me.ShowInTaskbar = False
         Me.Text = "Help"
         Me.ResumeLayout(False)
 

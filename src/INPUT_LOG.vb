@@ -29,7 +29,7 @@ Module INPUT_LOG
 
             Dim idx As Integer
 
-            Dim L_data As New System.IO.StreamReader(RIREKI_TF, System.Text.Encoding.Default)
+            Dim L_data As New System.IO.StreamReader(RIREKI_TF, System.Text.Encoding.GetEncoding(932))
 
             ' The file stores the newest entry first, so reading fills from the top slot down. A
             ' short file leaves the low slots Nothing, and lines past INI_D(1) are ignored.
@@ -84,8 +84,7 @@ Err_STOP:
             System.IO.File.Delete(RIREKI_TF)
         End If
 
-        ' The file is written as code page 932, while RIREKI_READ reads it with the system default
-        ' encoding.
+        ' The file is written as code page 932, the encoding RIREKI_READ reads it with.
         Dim L_DATA As New System.IO.StreamWriter(RIREKI_TF, True, System.Text.Encoding.GetEncoding(932))
 
         ' Writes the newest entry first, the order RIREKI_READ expects.

@@ -16,13 +16,13 @@ Public Class HistoryTests
 
     <Fact>
     Public Sub WriteThenRead_GiveTheSameEntries()
-        NewHistory("x1", "x2", "x3")
+        NewHistory("x1", "山田", "x3")
         RIREKI_TF = Path.GetTempFileName()
         RIREKI_WRITE()
         ReDim RIREKI_D(INI_D(1) - 1)
         RIREKI_READ()
         File.Delete(RIREKI_TF)
-        Assert.Equal({"x1", "x2", "x3"}, RIREKI_D.Skip(27))
+        Assert.Equal({"x1", "山田", "x3"}, RIREKI_D.Skip(27))
     End Sub
 
     <Fact>
