@@ -81,7 +81,12 @@ ErrRtn:
     Private Sub Button6_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles Button6.Click
         On Error Resume Next
-        System.Diagnostics.Process.Start(Application.StartupPath)
+        ' Mono の Process.Start はフォルダを開かないので、Linux では xdg-open に渡す
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & Application.StartupPath & """")
+        Else
+            System.Diagnostics.Process.Start(Application.StartupPath)
+        End If
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, _

@@ -51,8 +51,12 @@ If UBound(f_arrays) >= 50 Then
         Kill(Application.StartupPath & "\*.csv")
         MsgBox("削除しました。")
     End If
-    ' The folder opens on both OK and Cancel.
-    System.Diagnostics.Process.Start(Application.StartupPath)
+    ' The folder opens on both OK and Cancel; on Linux through xdg-open, as BT_CSV does.
+    If Environment.OSVersion.Platform = PlatformID.Unix Then
+        Process.Start("xdg-open", """" & Application.StartupPath & """")
+    Else
+        System.Diagnostics.Process.Start(Application.StartupPath)
+    End If
 End If
 
 Exit Sub
