@@ -30,6 +30,7 @@ Module DataGridView以外の方法
         cSqlConnection.Dispose()
         Exit Sub
 L0:
+        MsgBox(Err.Description)
         On Error Resume Next
         Debug.Print("Error! 接続1")
 
@@ -68,9 +69,9 @@ L0:
         ' データ取得
 
         MsgBox("取得出来ました。列数＝" & c_num)
-        ' Cancel caps output at the first 3 columns and OK keeps them all; Enter picks Cancel
+        ' OK caps output at the first 3 columns and Cancel keeps them all; Enter picks Cancel
         ' because it is the default button.
-        If MsgBox("出力列数を頭3個のみにしますか（高速処理の為）", vbOKCancel + vbQuestion + vbDefaultButton2, "確認") = vbCancel Then
+        If MsgBox("出力列数を頭3個のみにしますか（高速処理の為）", vbOKCancel + vbQuestion + vbDefaultButton2, "確認") = vbOK Then
             If c_num > 3 Then c_num = 3
         Else
         End If
@@ -90,8 +91,9 @@ L0:
         MessageBox.Show(str)
 
         Exit Sub
-' Any failure above only prints a debug line and returns.
+' Any failure above is shown, then the routine returns.
 L0:
+        MsgBox(Err.Description)
         On Error Resume Next
         Debug.Print("Error! ExecuteReaderTest")
     End Sub

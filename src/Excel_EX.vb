@@ -18,6 +18,9 @@ Module Excel_EX
                 Exit For
             End If
         Next
+        For Each p As System.Diagnostics.Process In procsArray
+            p.Dispose()
+        Next
         Exit Sub
 L0:
         On Error Resume Next

@@ -141,6 +141,7 @@ L0:
 
         Exit Sub
 L0:
+        MsgBox(Err.Description)
         On Error Resume Next
         Debug.Print("Error! Button2_Click")
     End Sub
@@ -163,6 +164,7 @@ L0:
 
         Exit Sub
 L0:
+        MsgBox(Err.Description)
         On Error Resume Next
         Debug.Print("Error! CheckBox1_CheckedChanged")
     End Sub
@@ -200,6 +202,7 @@ L0:
         Me.Close()
         Exit Sub
 L0:
+        MsgBox(Err.Description)
         On Error Resume Next
         Debug.Print("Error! Button7_Click")
     End Sub

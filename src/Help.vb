@@ -223,6 +223,7 @@ End If
 MsgBox("インポート完了しました。再起動して下さい。")
 Exit Sub
 err_:
+MsgBox(Err.Description)
 On Error Resume Next 'エラーの場合次の行を実行
 Debug.Print("Error! inport_exe")
 

@@ -95,7 +95,7 @@ Err_STOP:
         End While
 
         L_DATA.Close()  'ファイルをクローズする　必須
-        RIREKI_NN = idx - 1
+        NN_make()
         Exit Sub
 
 Err_STOP:
@@ -187,9 +187,8 @@ Err_STOP:
             End If
         Next
 
-        ' On a miss, the newest slot is overwritten with the combo box text and the other slots
-        ' are not shifted.
-        RIREKI_D(INI_D(1) - 1) = Fm_main.CB_AC.Text
+        ' On a miss, the combo box text is stored as the newest entry, the others shifting down.
+        stock_p()
 
         D_MATCH = False
 
@@ -272,8 +271,9 @@ Err_STOP:
         Exit Sub
 Err_STOP:
         'ファイル書き出しのとき
-        On Error Resume Next
+        ' The failure goes back to the caller, which shows it.
         Debug.Print("Error! INI_WRITE")
+        Throw Err.GetException()
 
     End Sub
 

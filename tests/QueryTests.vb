@@ -129,4 +129,19 @@ Public Class QueryTests
             CloseMain()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ReaderTest_OkLimitsTheOutputToTheFirstThreeColumns()
+        Dim fm As Fm_main = ShowMain()
+        Try
+            fm.TB_select.Text = "SELECT id, name, id, name FROM emp WHERE id = '2'"
+            fm.RadioButton1.Checked = True
+            Using cn As New SqlConnection("Data Source=127.0.0.1;User ID=sa;Password=x")
+                cn.Open()
+                Assert.Equal("2佐藤2" & Environment.NewLine, AnswerOk(Sub() ExecuteReaderTest(cn)).Last())
+            End Using
+        Finally
+            CloseMain()
+        End Try
+    End Sub
 End Class

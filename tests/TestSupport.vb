@@ -65,4 +65,23 @@ Module TestSupport
         t.Dispose()
         Return said
     End Function
+    ''' <summary>Runs act, pressing OK on each message box that it opens; returns those boxes' texts.</summary>
+    Public Function AnswerOk(ByVal act As Action) As List(Of String)
+        Dim said As New List(Of String)
+        Dim t As New Timer()
+        t.Interval = 200
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                                       said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                       f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        act()
+        t.Dispose()
+        Return said
+    End Function
 End Module
