@@ -138,7 +138,7 @@ Public Class QueryTests
             fm.RadioButton1.Checked = True
             Using cn As New SqlConnection("Data Source=127.0.0.1;User ID=sa;Password=x")
                 cn.Open()
-                Assert.Equal("2佐藤2" & Environment.NewLine, AnswerOk(Sub() ExecuteReaderTest(cn)).Last())
+                Assert.Equal("2佐藤2" & Environment.NewLine, AnswerMessage(Sub() ExecuteReaderTest(cn), True))
             End Using
         Finally
             CloseMain()

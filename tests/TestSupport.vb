@@ -45,36 +45,20 @@ Module TestSupport
         admin_md = False
     End Sub
 
-    ''' <summary>Runs act, closing the message box that it opens (Mono's MessageBoxForm); returns that box's text.</summary>
-    Public Function AnswerMessage(ByVal act As Action) As String
+    ''' <summary>
+    ''' Runs act, closing the message box that it opens (Mono's MessageBoxForm), or with ok pressing OK on each box
+    ''' that it opens; returns the last box's text.
+    ''' </summary>
+    Public Function AnswerMessage(ByVal act As Action, Optional ByVal ok As Boolean = False) As String
         Dim said As String = Nothing
         Dim t As New Timer()
         t.Interval = 200
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.GetType().Name = "MessageBoxForm" Then
-                                       t.Stop()
-                                       said = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                                       f.Close()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        act()
-        t.Dispose()
-        Return said
-    End Function
-    ''' <summary>Runs act, pressing OK on each message box that it opens; returns those boxes' texts.</summary>
-    Public Function AnswerOk(ByVal act As Action) As List(Of String)
-        Dim said As New List(Of String)
-        Dim t As New Timer()
-        t.Interval = 200
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
                                    If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                       said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                       f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                       If Not ok Then t.Stop()
+                                       said = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                       If ok Then f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick() Else f.Close()
                                        Exit For
                                    End If
                                Next
