@@ -69,8 +69,7 @@ L0:
         End If
 
 
-        ' This 1000 must stay in step with the upper limit in n_chk.
-        Me.Label3.Text = "(max:" & CStr(1000) & ")"
+        Me.Label3.Text = "(max:" & maxlog_n & ")"
 
         Exit Sub
 L0:
@@ -188,7 +187,7 @@ L0:
 
         Dim txt As String
 
-        txt = "デフォルトに設定に戻して良いですか。" & vbCrLf & "デフォルトの最大LOG数は【" & CStr(30) & "】です。最大LOG数を現在より小さくすると、古いデータから削除されます。またオプションによりデータをテキスト編集可能です。"
+        txt = "デフォルトに設定に戻して良いですか。" & vbCrLf & "デフォルトの最大LOG数は【" & D_RIREKI & "】です。最大LOG数を現在より小さくすると、古いデータから削除されます。またオプションによりデータをテキスト編集可能です。"
         ' Cancel is the default button, so pressing Enter does not reset the settings.
         If MsgBox(txt, vbQuestion + vbOKCancel + vbDefaultButton2, "確認") = MsgBoxResult.Cancel Then
             Exit Sub
@@ -261,7 +260,7 @@ L0:
 
             INPUT_LOG.set_tmp = Me.TextBox1.Text
 
-            MsgBox("再入力して下さい。" & vbCrLf & CStr(5) & "～" & CStr(1000) & "が有効です。")
+            MsgBox("再入力して下さい。" & vbCrLf & minlog_n & "～" & maxlog_n & "が有効です。")
             Me.TextBox1.Text = CStr(INPUT_LOG.INI_D(1))
             Me.Button8.BackColor = Color.Red
 
@@ -289,7 +288,7 @@ L0:
         Dim i As Integer
 
         If Integer.TryParse(Me.TextBox1.Text, i) = True Then
-            If i < 5 Or i > 1000 Then
+            If i < minlog_n Or i > maxlog_n Then
                 n_chk = False
             Else
                 n_chk = True

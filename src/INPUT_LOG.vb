@@ -3,7 +3,7 @@
 ''' 0 to the newest at INI_D(1)-1, and INI_D stores every setting as text.
 ''' </summary>
 Module INPUT_LOG
-    Public Const maxlog_n1 As Integer = 1000
+    Public Const maxlog_n As Integer = 1000
     Public Const minlog_n As Integer = 5
     Public Const D_RIREKI As Integer = 30
     Public set_tmp As String
