@@ -6,10 +6,8 @@ Module Excel_EX
         ' アプリケーション名「Microsoft Excel -」の内、
         ' 先頭文字列「ファイルA」とマッチする
         procsArray = System.Diagnostics.Process.GetProcessesByName("Excel")
-        Dim titlename As String
-        titlename = "" & f_name & ""
         ' This is a prefix match, e.g. f_name "Book1" matches "Microsoft Excel - Book1.xlsx".
-        Dim pattern As String = "Microsoft Excel - " + titlename
+        Dim pattern As String = "Microsoft Excel - " + f_name
         For Each p As System.Diagnostics.Process In procsArray
             If p.MainWindowTitle.StartsWith(pattern) Then
                 ' アクティブにする

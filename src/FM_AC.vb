@@ -29,7 +29,7 @@ L0:
 
         ' Seed the pending size with the current one and mark it valid, so saving without pressing
         ' Set keeps the existing maximum.
-        INPUT_LOG.set_tmp = CStr(INPUT_LOG.INI_D(1))
+        INPUT_LOG.set_tmp = INPUT_LOG.INI_D(1)
         INPUT_LOG.logn_ch = True
 
         Me.Button8.BackColor = Color.Green
@@ -45,7 +45,7 @@ L0:
 
         End If
 
-        Me.TextBox2.Text = CStr(INPUT_LOG.INI_D(9))
+        Me.TextBox2.Text = INPUT_LOG.INI_D(9)
 
         Call cont_ini()
         Dim txt As String = ""
@@ -92,8 +92,8 @@ L0:
         If INPUT_LOG.logn_ch = True Then 'ログ数異常なし
             INPUT_LOG.INI_D(1) = INPUT_LOG.set_tmp
             'ログ数設定
-            INPUT_LOG.RIREKI_D = New String(CInt(CDbl(INPUT_LOG.INI_D(1)) - 1)) {}
-            INPUT_LOG.A_COMP = New String(CInt(CDbl(INPUT_LOG.INI_D(1)) - 1)) {}
+            INPUT_LOG.RIREKI_D = New String(INPUT_LOG.INI_D(1) - 1) {}
+            INPUT_LOG.A_COMP = New String(INPUT_LOG.INI_D(1) - 1) {}
         Else
             MsgBox("最大LOG数が異常です。再入力して下さい。")
             Exit Sub
@@ -104,15 +104,15 @@ L0:
         'オートコンプリート機能の有効性
 
         If Me.RadioButton1.Checked = True Then
-            INPUT_LOG.INI_D(2) = CStr(1)
+            INPUT_LOG.INI_D(2) = "1"
         End If
 
         If Me.RadioButton2.Checked = True Then
-            INPUT_LOG.INI_D(2) = CStr(2)
+            INPUT_LOG.INI_D(2) = "2"
         End If
 
         If Me.RadioButton3.Checked = True Then
-            INPUT_LOG.INI_D(2) = CStr(3)
+            INPUT_LOG.INI_D(2) = "3"
         End If
 
         'コンプリートソート
@@ -128,7 +128,6 @@ L0:
         ' An empty caption keeps the previous OK button text.
         If Me.TextBox2.Text <> "" Then
             INPUT_LOG.INI_D(9) = Me.TextBox2.Text
-            Fm_main.BT_OK.Text = INPUT_LOG.INI_D(9)
             Fm_main.BT_OK.Text = INPUT_LOG.INI_D(9)
         End If
 
@@ -210,16 +209,16 @@ L0:
         On Error GoTo L0
 
         Me.CheckBox1.Checked = CBool(INPUT_LOG.INI_D(0))
-        Me.TextBox1.Text = CStr(INPUT_LOG.INI_D(1))
+        Me.TextBox1.Text = INPUT_LOG.INI_D(1)
 
         ' Any other stored value leaves the radio buttons as they are.
-        Select Case CStr(INPUT_LOG.INI_D(2))
+        Select Case INPUT_LOG.INI_D(2)
 
-            Case CStr(1)
+            Case "1"
                 Me.RadioButton1.Checked = True
-            Case CStr(2)
+            Case "2"
                 Me.RadioButton2.Checked = True
-            Case CStr(3)
+            Case "3"
                 Me.RadioButton3.Checked = True
 
         End Select
@@ -252,7 +251,7 @@ L0:
             Dim txt As String
             txt = "最大LOG数を現在より小さくすると、古いデータから削除されます。またオプションによりデータをテキスト編集可能です。"
             If MsgBox(txt, vbQuestion + vbOKCancel + vbDefaultButton2, "確認") = MsgBoxResult.Cancel Then
-                Me.TextBox1.Text = CStr(INPUT_LOG.INI_D(1))
+                Me.TextBox1.Text = INPUT_LOG.INI_D(1)
                 Exit Sub
 
             End If
@@ -261,7 +260,7 @@ L0:
             INPUT_LOG.set_tmp = Me.TextBox1.Text
 
             MsgBox("再入力して下さい。" & vbCrLf & minlog_n & "～" & maxlog_n & "が有効です。")
-            Me.TextBox1.Text = CStr(INPUT_LOG.INI_D(1))
+            Me.TextBox1.Text = INPUT_LOG.INI_D(1)
             Me.Button8.BackColor = Color.Red
 
             Exit Sub

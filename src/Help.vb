@@ -160,8 +160,8 @@ FileList = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
 Path = System.IO.Path.GetDirectoryName(FileList(0))
 MsgBox("インポート出来るファイルは、shift jisのテキストファイルです。" & vbCrLf & "このインポートプログラムではコードはチェックしていませんので、御注意下さい。")
 code_conv("SHIFT-JIS", FileList(0), "utf8", Path & "\tmp.txt")
-inport_exe(Path & "\tmp.txt".ToString, FileList(0))
-System.IO.File.Delete(Path & "\tmp.txt".ToString)
+inport_exe(Path & "\tmp.txt", FileList(0))
+System.IO.File.Delete(Path & "\tmp.txt")
 Me.Close()
 Exit Sub
 err_:
@@ -190,7 +190,7 @@ fileList = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
 
 TopMost = True
 
-MsgBox(fileList(0).ToString)
+MsgBox(fileList(0))
 
 TopMost = False
 

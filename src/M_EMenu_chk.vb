@@ -13,8 +13,6 @@ Module M_EMenu_chk
         Dim ProcessList As System.Diagnostics.Process()
         ProcessList = System.Diagnostics.Process.GetProcesses()
 
-        Dim NOW_MEMU As String = String.Empty
-
         Dim temp_pro As System.Diagnostics.Process
 
         For Each temp_pro In ProcessList
