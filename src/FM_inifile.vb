@@ -22,7 +22,7 @@ Module FM_inifile
     ByVal lpFileName As String) As Int32 
 
     'GetIni  从INI文件中读出一个字符串 
-    '参数: (  Apname  as   brings)   节点名称;(  KeyName   as   brings)   关键字;(  Defaults   as   brings)   缺省值;  (Filename)   Ini文件名; 
+    '参数: (  Apname  as   String)   节点名称;(  KeyName   as   String)   关键字;(  Defaults   as   String)   缺省值;  (Filename)   Ini文件名; 
     '返回值: 成功--返回从INI文件中读到的字符串; 失败--返回缺省值 
     Public Function GetIni(ByVal ApName As String, ByVal KeyName As String, _
                ByVal Defaults As String, ByVal Filename As String) As String 
