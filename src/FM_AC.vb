@@ -69,7 +69,7 @@ L0:
         End If
 
 
-        Me.Label3.Text = "(max:" & maxlog_n & ")"
+        Me.Label3.Text = "(max:" & INPUT_LOG.maxlog_n & ")"
 
         Exit Sub
 L0:
@@ -186,7 +186,7 @@ L0:
 
         Dim txt As String
 
-        txt = "デフォルトに設定に戻して良いですか。" & vbCrLf & "デフォルトの最大LOG数は【" & D_RIREKI & "】です。最大LOG数を現在より小さくすると、古いデータから削除されます。またオプションによりデータをテキスト編集可能です。"
+        txt = "デフォルトに設定に戻して良いですか。" & vbCrLf & "デフォルトの最大LOG数は【" & INPUT_LOG.D_RIREKI & "】です。最大LOG数を現在より小さくすると、古いデータから削除されます。またオプションによりデータをテキスト編集可能です。"
         ' Cancel is the default button, so pressing Enter does not reset the settings.
         If MsgBox(txt, vbQuestion + vbOKCancel + vbDefaultButton2, "確認") = MsgBoxResult.Cancel Then
             Exit Sub
@@ -259,7 +259,7 @@ L0:
 
             INPUT_LOG.set_tmp = Me.TextBox1.Text
 
-            MsgBox("再入力して下さい。" & vbCrLf & minlog_n & "～" & maxlog_n & "が有効です。")
+            MsgBox("再入力して下さい。" & vbCrLf & INPUT_LOG.minlog_n & "～" & INPUT_LOG.maxlog_n & "が有効です。")
             Me.TextBox1.Text = INPUT_LOG.INI_D(1)
             Me.Button8.BackColor = Color.Red
 
@@ -287,7 +287,7 @@ L0:
         Dim i As Integer
 
         If Integer.TryParse(Me.TextBox1.Text, i) = True Then
-            If i < minlog_n Or i > maxlog_n Then
+            If i < INPUT_LOG.minlog_n Or i > INPUT_LOG.maxlog_n Then
                 n_chk = False
             Else
                 n_chk = True
